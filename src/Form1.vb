@@ -34,6 +34,14 @@ Public Class Form1
         '''------------------------------------------------------------------------------------
         DropFileList1.gfnc_blnListClear()
     End Sub
+    Private Sub 終了QToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 終了QToolStripMenuItem.Click
+        '''------------------------------------------------------------------------------------
+        ''' <summary>
+        '''     フォームを閉じます
+        ''' </summary>
+        '''------------------------------------------------------------------------------------
+        Me.Close()
+    End Sub
     Private Sub 圧縮CToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 圧縮CToolStripMenuItem.Click
         ''zipファイル名指定
         SaveFileDialog1.FileName = "*.zip"

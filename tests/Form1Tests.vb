@@ -15,7 +15,7 @@ Public Class Form1Tests
         If Directory.Exists(m_strWork) Then Directory.Delete(m_strWork, True)
     End Sub
 
-    '' Mono がドロップを届けるように DragDrop を起こす
+    '' Mono が届けるように DragEnter・DragDrop を起こす
     Private Shared Sub Raise(ByVal strEvent As String, ByVal objList As DropFileList, ByVal e As DragEventArgs)
         GetType(Control).GetMethod("On" + strEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objList, New Object() {e})
     End Sub

@@ -16,13 +16,13 @@ Public Class Form1
             Dim strFilePath As String = ""
 
             For i = 0 To m_strTempPath.Length - 1
-                strFilePath = Dir(CStr(m_strTempPath(i)) + "\*.*")
+                strFilePath = Dir(m_strTempPath(i) + "\*.*")
                 While strFilePath <> ""
-                    Kill(CStr(m_strTempPath(i)) + "\" + strFilePath)
+                    Kill(m_strTempPath(i) + "\" + strFilePath)
                     strFilePath = Dir()
                 End While
                 ' RmDir needs an empty folder, so its files are deleted first.
-                RmDir(CStr(m_strTempPath(i)))
+                RmDir(m_strTempPath(i))
             Next
         End If
     End Sub
@@ -70,7 +70,7 @@ Public Class Form1
 
             '' 一時ファイルの作成
             For i = 0 To strPath.Length - 1
-                strTempPath = CStr(m_strTempPath(m_intTempCNT)) + "\" + Path.GetFileName(strPath(i))
+                strTempPath = m_strTempPath(m_intTempCNT) + "\" + Path.GetFileName(strPath(i))
                 FileCopy(strPath(i), strTempPath)
                 '' タイムスタンプの変更
                 File.SetCreationTime(strTempPath, dtTime)
@@ -89,9 +89,9 @@ Public Class Form1
                 ' The temp folder is listed, not strPath, so the archive takes the re-stamped
                 ' copies. Dir keeps state between calls, so no other Dir call may run inside this
                 ' loop.
-                strTempPath = Dir(CStr(m_strTempPath(m_intTempCNT)) + "\*.*")
+                strTempPath = Dir(m_strTempPath(m_intTempCNT) + "\*.*")
                 While strTempPath <> ""
-                    objZip.AddFile(CStr(m_strTempPath(m_intTempCNT)) + "\" + strTempPath, "")
+                    objZip.AddFile(m_strTempPath(m_intTempCNT) + "\" + strTempPath, "")
                     strTempPath = Dir()
                 End While
                 objZip.Save(strFIle)

@@ -49,7 +49,7 @@ Public Class Form1
         If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub ''キャンセルされたら終了
 
         Dim i As Integer    ''カウンター
-        Dim strFIle As String = SaveFileDialog1.FileName    ''保存ファイル名
+        Dim strFile As String = SaveFileDialog1.FileName    ''保存ファイル名
         Dim strPath() As String = DropFileList1.FileName   ''リスト内ファイル名
         Dim strTempPath As String = ""  ''一時保存ファイル名
         Dim dtTime As Date '' タイムスタンプ
@@ -94,15 +94,15 @@ Public Class Form1
                     objZip.AddFile(m_strTempPath(m_intTempCNT) + "\" + strTempPath, "")
                     strTempPath = Dir()
                 End While
-                objZip.Save(strFIle)
+                objZip.Save(strFile)
             End Using
             m_intTempCNT = m_intTempCNT + 1
 
             '' 指定ファイルへのタイムスタンプの変更 
-            File.SetCreationTime(strFIle, dtTime)
+            File.SetCreationTime(strFile, dtTime)
             ' These stamps come after Save, because writing the archive sets its own times.
-            File.SetLastWriteTime(strFIle, dtTime)
-            File.SetLastAccessTime(strFIle, dtTime)
+            File.SetLastWriteTime(strFile, dtTime)
+            File.SetLastAccessTime(strFile, dtTime)
 
             strMsg = "ファイルの圧縮が終了しました。"
             MsgBox(strMsg, vbInformation, Text)
